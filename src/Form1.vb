@@ -94,7 +94,7 @@ Public Class Form1
     Private UUID3 As String = "&confirm=t&uuid=29e57557-113c-4873-9f1b-4bc790f183cb&at=ALt4Tm0Ba_rf96ljFE1oxgzoOoON:1690793147911"
     Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Dim directories() As String = New String() {"PS5\Full", "PS5\Last", "PS5\Update", "PS4\Full", "PS4\Last", "PS4\Update", "PS3\Last", "PSV\Last", "PSP", "PSP_Go"}
-        For Each dir In directories
+        For Each dir As String In directories
             If Not Directory.Exists(dir) Then
                 Directory.CreateDirectory(dir)
             End If
