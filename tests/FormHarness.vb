@@ -10,6 +10,7 @@ Public Class FormHarness
     Public ReadOnly Form As LorreMex.Form1
     Public ReadOnly WorkFolder As String
     Private ReadOnly previousFolder As String = Environment.CurrentDirectory
+    Private ReadOnly appFiles As New List(Of String)
 
     Public Sub New(ParamArray files As String())
         WorkFolder = Path.Combine(Path.GetTempPath(), "lorremex-" & Guid.NewGuid().ToString("N"))
@@ -40,7 +41,19 @@ Public Class FormHarness
         If version IsNot Nothing Then Form.Version.SelectedItem = version
     End Sub
 
+    ''' <summary>
+    ''' The path that Form1 writes as appPath &amp; name: under Mono a backslash is part of a file's
+    ''' name. Any file there is deleted now and when the test ends.
+    ''' </summary>
+    Public Function AppFile(name As String) As String
+        Dim file = Application.StartupPath & name
+        IO.File.Delete(file)
+        appFiles.Add(file)
+        Return file
+    End Function
+
     Public Sub Dispose() Implements IDisposable.Dispose
+        appFiles.ForEach(AddressOf File.Delete)
         For Each open In Application.OpenForms.Cast(Of Form)().ToList()
             open.Close()
         Next
