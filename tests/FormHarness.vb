@@ -1,5 +1,3 @@
-Imports System.Threading
-
 ''' <summary>
 ''' Opens Form1 as the program does, in an empty working folder of its own that holds the
 ''' given files, and pumps its messages so that its timers and workers run.
@@ -29,7 +27,7 @@ Public Class FormHarness
         Dim until = DateTime.Now.AddSeconds(seconds)
         While Not done() AndAlso DateTime.Now < until
             Application.DoEvents()
-            Thread.Sleep(10)
+            Threading.Thread.Sleep(10)
         End While
         Return done()
     End Function
