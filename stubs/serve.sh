@@ -5,7 +5,7 @@
 stubs=$(cd "$(dirname "${BASH_SOURCE[0]}")" && pwd)
 
 serve_folder() {
-    local port=${LORREMEX_PROXY_PORT:-8631}
+    local port=8631
     dotnet build "$stubs/ServerStandIn.vbproj" -nologo -v q >/dev/null
     scratch=$(mktemp -d)
     openssl req -x509 -newkey rsa:2048 -nodes -days 30 -subj /CN=drive.google.com \
