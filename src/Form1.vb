@@ -465,22 +465,28 @@ Public Class Form1
         DownloadTool.Enabled = False
         Log1.Text = "Checking update.."
         Dim Client As New WebClient
-        Dim WEbUpdater As String = Client.DownloadString("http://consoletools.example/PS_OS/latestVersion.txt")
-        If WEbUpdater > GlobalVariables.appVer Then
-            Client.DownloadFile("http://consoletools.example/PS_OS/Updater_PS.exe", String.Format("{0}\Updater_PS.exe", appPath))
-            Client.Dispose()
-            Log1.Text = String.Format("Downloading Updater: v{0}...", WEbUpdater)
-            T_Update.Enabled = True
-        Else
-            Log1.Text = "You are using the latest version !!"
+        Try
+            Dim WEbUpdater As String = Client.DownloadString("http://consoletools.example/PS_OS/latestVersion.txt")
+            If WEbUpdater > GlobalVariables.appVer Then
+                Client.DownloadFile("https://consoletools.example/PS_OS/Updater_PS.exe", String.Format("{0}\Updater_PS.exe", appPath))
+                Log1.Text = String.Format("Downloading Updater: v{0}...", WEbUpdater)
+                T_Update.Enabled = True
+            Else
+                Log1.Text = "You are using the latest version !!"
+                AbortPrepare_Click(Nothing, Nothing)
+                PrepareTool.Enabled = True
+            End If
+        Catch
+            Log1.Text = "Server error !!"
             AbortPrepare_Click(Nothing, Nothing)
             PrepareTool.Enabled = True
-        End If
+        End Try
+        Client.Dispose()
     End Sub
 
     Private Sub T_Update_Tick(sender As Object, e As EventArgs) Handles T_Update.Tick
         T_Update.Enabled = False
-        Process.Start("Updater_PS.exe")
+        Process.Start(String.Format("{0}\Updater_PS.exe", appPath))
         Dim Proc() = Process.GetProcesses
         For Each R In Proc
             If R.ProcessName = "LorreMex" Then

@@ -4,7 +4,7 @@
 ' from the files under one folder:
 '   GET http://HOST/PATH  gives FOLDER/HOST/PATH (a path ending in / gives its index.html);
 '   CONNECT HOST:443      answers 200, speaks TLS as HOST with the given certificate, and
-'                         GET /uc?...&id=ID gives FOLDER/HOST/ID.
+'                         GET /uc?...&id=ID gives FOLDER/HOST/ID and GET /PATH FOLDER/HOST/PATH.
 ' A file that is not there gives 404.
 ' Use: mono ServerStandIn.exe FOLDER PORT CERTIFICATE.pfx (listens on 127.0.0.1:PORT)
 Module ServerStandIn
@@ -36,7 +36,9 @@ Module ServerStandIn
                     Using tls As New SslStream(stream)
                         tls.AuthenticateAsServer(certificate)
                         Dim target As New Uri("https://" & host & ReadRequestLine(tls)(1))
-                        Answer(tls, Path.Combine(folder, host, QueryValue(target.Query, "id")))
+                        Dim name As String = QueryValue(target.Query, "id")
+                        If name = "" Then name = Uri.UnescapeDataString(target.AbsolutePath).TrimStart("/"c)
+                        Answer(tls, Path.Combine(folder, host, name))
                     End Using
                 Else
                     Dim target As New Uri(request(1))

@@ -1,7 +1,7 @@
 # Sourced by tests/run and start. serve_folder FOLDER builds the server stand-in
-# (ServerStandIn.vb), makes its certificate for drive.google.com in a scratch HOME whose Mono
-# trusts it, starts it on 127.0.0.1 over FOLDER and points http_proxy at it. The stand-in and
-# the scratch HOME go when the calling script exits.
+# (ServerStandIn.vb), makes its certificate for drive.google.com and consoletools.example in a
+# scratch HOME whose Mono trusts it, starts it on 127.0.0.1 over FOLDER and points http_proxy at
+# it. The stand-in and the scratch HOME go when the calling script exits.
 stubs=$(cd "$(dirname "${BASH_SOURCE[0]}")" && pwd)
 
 serve_folder() {
@@ -9,7 +9,7 @@ serve_folder() {
     dotnet build "$stubs/ServerStandIn.vbproj" -nologo -v q >/dev/null
     scratch=$(mktemp -d)
     openssl req -x509 -newkey rsa:2048 -nodes -days 30 -subj /CN=drive.google.com \
-        -addext subjectAltName=DNS:drive.google.com -keyout "$scratch/key.pem" -out "$scratch/cert.pem" 2>/dev/null
+        -addext subjectAltName=DNS:drive.google.com,DNS:consoletools.example -keyout "$scratch/key.pem" -out "$scratch/cert.pem" 2>/dev/null
     openssl pkcs12 -export -passout pass: -certpbe PBE-SHA1-3DES -keypbe PBE-SHA1-3DES -macalg sha1 \
         -inkey "$scratch/key.pem" -in "$scratch/cert.pem" -out "$scratch/cert.pfx"
     export HOME=$scratch

@@ -84,7 +84,7 @@ Public Class OnlineTests
     End Sub
 
     <Fact>
-    Public Sub Check_update_fetches_a_newer_updater_and_otherwise_says_it_is_the_latest()
+    Public Sub Check_update_fetches_a_newer_updater_and_otherwise_says_it_is_the_latest_or_cannot_tell()
         ServerFolder.Serve(("consoletools.example/PS_OS/latestVersion.txt", "148"),
                            ("consoletools.example/PS_OS/Updater_PS.exe", "updater 148"))
         Using h As New FormHarness()
@@ -100,6 +100,12 @@ Public Class OnlineTests
         Using h As New FormHarness()
             h.Form.Updater.PerformClick()
             Assert.Equal("You are using the latest version !!", h.Form.Log1.Text)
+            Assert.True(h.Form.PrepareTool.Enabled AndAlso h.Form.DownloadTool.Enabled AndAlso h.Form.Updater.Enabled)
+        End Using
+        ServerFolder.Serve()
+        Using h As New FormHarness()
+            h.Form.Updater.PerformClick()
+            Assert.Equal("Server error !!", h.Form.Log1.Text)
             Assert.True(h.Form.PrepareTool.Enabled AndAlso h.Form.DownloadTool.Enabled AndAlso h.Form.Updater.Enabled)
         End Using
     End Sub
