@@ -829,19 +829,27 @@ Public Class Form1
         If Console.SelectedItem = "PlayStation 5 - [PS5]" Then
             If Version.SelectedItem = "Full" Then
                 If File.Exists($"PS5\Full\{Firmware.Text}\PS5UPDATE.PUP") Then
-                    Log1.Text = "Preparing USB, please wait.."
+                    Invoke(CType(Sub()
+                                     Log1.Text = "Preparing USB, please wait.."
+                                 End Sub, MethodInvoker))
                     FileCopy($"PS5\Full\{Firmware.Text}\PS5UPDATE.PUP", Disk & "PS5\UPDATE\PS5UPDATE.PUP")
                 Else
-                    Log1.Text = "Please download firmware file first !!"
-                    AbortPrepare_Click(Nothing, Nothing)
+                    Invoke(CType(Sub()
+                                     Log1.Text = "Please download firmware file first !!"
+                                     AbortPrepare_Click(Nothing, Nothing)
+                                 End Sub, MethodInvoker))
                 End If
             ElseIf Version.SelectedItem = "Update" Then
                 If File.Exists($"PS5\Update\{Firmware.Text}\PS5UPDATE.PUP") Then
-                    Log1.Text = "Preparing USB, please wait.."
+                    Invoke(CType(Sub()
+                                     Log1.Text = "Preparing USB, please wait.."
+                                 End Sub, MethodInvoker))
                     FileCopy($"PS5\Update\{Firmware.Text}\PS5UPDATE.PUP", Disk & "PS5\UPDATE\PS5UPDATE.PUP")
                 Else
-                    Log1.Text = "Please download firmware file first !!"
-                    AbortPrepare_Click(Nothing, Nothing)
+                    Invoke(CType(Sub()
+                                     Log1.Text = "Please download firmware file first !!"
+                                     AbortPrepare_Click(Nothing, Nothing)
+                                 End Sub, MethodInvoker))
                 End If
             End If
         End If
@@ -982,7 +990,9 @@ Public Class Form1
                                  End Sub, MethodInvoker))
                     FileCopy($"PS4\Full\{Firmware.Text}\PS4UPDATE.PUP", Disk & "PS4\UPDATE\PS4UPDATE.PUP")
                 Else
-                    Log1.Text = "Please download firmware file first !!"
+                    Invoke(CType(Sub()
+                                     Log1.Text = "Please download firmware file first !!"
+                                 End Sub, MethodInvoker))
                 End If
             End If
             If Version.SelectedItem = "Update" Then
@@ -992,7 +1002,9 @@ Public Class Form1
                                  End Sub, MethodInvoker))
                     FileCopy($"PS4\Update\{Firmware.Text}\PS4UPDATE.PUP", Disk & "PS4\UPDATE\PS4UPDATE.PUP")
                 Else
-                    Log1.Text = "Please download firmware file first !!"
+                    Invoke(CType(Sub()
+                                     Log1.Text = "Please download firmware file first !!"
+                                 End Sub, MethodInvoker))
                 End If
             End If
         End If
@@ -1009,7 +1021,9 @@ Public Class Form1
                              End Sub, MethodInvoker))
                 FileCopy($"PS3\{Firmware.Text}\PS3UPDAT.PUP", Disk & "PS3\UPDATE\PS3UPDAT.PUP")
             Else
-                Log1.Text = "Please download firmware file first !!"
+                Invoke(CType(Sub()
+                                 Log1.Text = "Please download firmware file first !!"
+                             End Sub, MethodInvoker))
             End If
         End If
     End Sub
@@ -1026,7 +1040,9 @@ Public Class Form1
                                  End Sub, MethodInvoker))
                     FileCopy($"PSP\{Firmware.Text}\EBOOT.PBP", Disk & "PSP\GAME\UPDATE\EBOOT.PBP")
                 Else
-                    Log1.Text = "Please download firmware file first !!"
+                    Invoke(CType(Sub()
+                                     Log1.Text = "Please download firmware file first !!"
+                                 End Sub, MethodInvoker))
                 End If
             End If
             If Version.SelectedItem = "Go N1000" Then
@@ -1036,7 +1052,9 @@ Public Class Form1
                                  End Sub, MethodInvoker))
                     FileCopy($"PSP_Go\{Firmware.Text}\EBOOT.PBP", Disk & "PSP\GAME\UPDATE\EBOOT.PBP")
                 Else
-                    Log1.Text = "Please download firmware file first !!"
+                    Invoke(CType(Sub()
+                                     Log1.Text = "Please download firmware file first !!"
+                                 End Sub, MethodInvoker))
                 End If
             End If
         End If
@@ -1079,12 +1097,14 @@ Public Class Form1
         DownloadTool.Enabled = True
         ProgressBar1.Style = ProgressBarStyle.Blocks
         Updater.Enabled = True
+        Disks_SelectedIndexChanged(Nothing, Nothing)
     End Sub
 
     Private Sub StartPrepare_Click(sender As Object, e As EventArgs) Handles StartPrepare.Click
         DownloadTool.Enabled = False
         ProgressBar1.Style = ProgressBarStyle.Marquee
         Updater.Enabled = False
+        PrepareUSB.Enabled = False
     End Sub
 
     Private Sub StartDownload_Click(sender As Object, e As EventArgs) Handles StartDownload.Click

@@ -17,6 +17,8 @@ Public Class FormHarness
         For Each name In files
             File.WriteAllText(name, "contents of " & name)
         Next
+        ' As under a debugger on Windows: a control touched from a worker thread throws.
+        Control.CheckForIllegalCrossThreadCalls = True
         Form = New LorreMex.Form1()
         Form.Show()
         Application.DoEvents()

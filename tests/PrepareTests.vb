@@ -20,6 +20,16 @@ Public Class PrepareTests
             Assert.Equal("Done.", h.Form.Log1.Text)
             Assert.Equal("contents of PS4\Update\11.00\PS4UPDATE.PUP", File.ReadAllText("U:\PS4\UPDATE\PS4UPDATE.PUP"))
         End Using
+        ' The PS5 worker reports from its own thread; a second click while it copies does nothing.
+        Using h As New FormHarness("PS5\Full\23.02-08.00.00\PS5UPDATE.PUP")
+            h.Choose("PlayStation 5 - [PS5]", "23.02-08.00.00", "Full")
+            PickDrive(h.Form)
+            h.Form.PrepareUSB.PerformClick()
+            Prepare(h)
+            Assert.Equal("Done.", h.Form.Log1.Text)
+            Assert.True(h.Form.PrepareUSB.Enabled)
+            Assert.Equal("contents of PS5\Full\23.02-08.00.00\PS5UPDATE.PUP", File.ReadAllText("U:\PS5\UPDATE\PS5UPDATE.PUP"))
+        End Using
     End Sub
 
     <Fact>
