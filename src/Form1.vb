@@ -466,10 +466,10 @@ Public Class Form1
         Log1.Text = "Checking update.."
         Dim Client As New WebClient
         Try
-            Dim WEbUpdater As String = Client.DownloadString("http://consoletools.example/PS_OS/latestVersion.txt")
-            If WEbUpdater > GlobalVariables.appVer Then
+            Dim latestVersion As String = Client.DownloadString("http://consoletools.example/PS_OS/latestVersion.txt")
+            If latestVersion > GlobalVariables.appVer Then
                 Client.DownloadFile("https://consoletools.example/PS_OS/Updater_PS.exe", String.Format("{0}\Updater_PS.exe", appPath))
-                Log1.Text = String.Format("Downloading Updater: v{0}...", WEbUpdater)
+                Log1.Text = String.Format("Downloading Updater: v{0}...", latestVersion)
                 T_Update.Enabled = True
             Else
                 Log1.Text = "You are using the latest version !!"
