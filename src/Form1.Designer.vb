@@ -58,7 +58,7 @@ Partial Class Form1
         Me.PictureBox1 = New System.Windows.Forms.PictureBox()
         Me.T_Update = New System.Windows.Forms.Timer(Me.components)
         Me.Fw_Exists = New System.Windows.Forms.Timer(Me.components)
-        Me.GodMxxx = New System.Windows.Forms.Timer(Me.components)
+        Me.GodMode = New System.Windows.Forms.Timer(Me.components)
         Me.GMOFF = New System.Windows.Forms.Timer(Me.components)
         Me.Cleaner = New System.Windows.Forms.Timer(Me.components)
         Me.PS4Work = New System.ComponentModel.BackgroundWorker()
@@ -430,9 +430,9 @@ Partial Class Form1
         Me.Fw_Exists.Enabled = True
         Me.Fw_Exists.Interval = 650
         '
-        'GodMxxx
+        'GodMode
         '
-        Me.GodMxxx.Interval = 5000
+        Me.GodMode.Interval = 5000
         '
         'GMOFF
         '
@@ -509,7 +509,7 @@ Partial Class Form1
     Friend WithEvents CheckOk As Label
     Friend WithEvents Fw_Exists As Timer
     Friend WithEvents Check2Ok As Label
-    Friend WithEvents GodMxxx As Timer
+    Friend WithEvents GodMode As Timer
     Friend WithEvents GMOFF As Timer
     Friend WithEvents Cleaner As Timer
     Friend WithEvents PS4Work As System.ComponentModel.BackgroundWorker

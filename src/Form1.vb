@@ -921,7 +921,7 @@ Public Class Form1
             Log1.Text = "Error, not support !!"
             If Version.SelectedItem = "Go N1000" Then
                 If Firmware.SelectedItem = "6.30" Then
-                    GodMxxx.Enabled = True
+                    GodMode.Enabled = True
                 End If
             End If
         End If
@@ -946,8 +946,8 @@ Public Class Form1
         End If
     End Sub
 
-    Private Sub GodMxxx_Tick(sender As Object, e As EventArgs) Handles GodMxxx.Tick
-        GodMxxx.Enabled = False
+    Private Sub GodMode_Tick(sender As Object, e As EventArgs) Handles GodMode.Tick
+        GodMode.Enabled = False
         WebPs_ver.Enabled = True
         GMOFF.Enabled = True
     End Sub
