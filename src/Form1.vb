@@ -401,37 +401,37 @@ Public Class Form1
                     WebPs_ver.Text = "---"
                 End If
                 If Console.SelectedItem = "PlayStation Vita - [PSV]" Then
-                    Dim D1 As String = Client.DownloadString("http://consoletools.example/PS_OS/PSV_F.txt")
+                    Dim latestUrl As String = Client.DownloadString("http://consoletools.example/PS_OS/PSV_F.txt")
                     Log1.Text = "Downloading file, please wait.."
                     Try
-                        Client.DownloadFileAsync(New Uri(D1), appPath & "\PSV\Last\PSVUPDAT.PUP")
+                        Client.DownloadFileAsync(New Uri(latestUrl), appPath & "\PSV\Last\PSVUPDAT.PUP")
                     Catch
                         Log1.Text = "File error !!"
                     End Try
                 End If
                 If Console.SelectedItem = "PlayStation 3 - [PS3]" Then
-                    Dim D2 As String = Client.DownloadString("http://consoletools.example/PS_OS/PS3_F.txt")
+                    Dim latestUrl As String = Client.DownloadString("http://consoletools.example/PS_OS/PS3_F.txt")
                     Log1.Text = "Downloading file, please wait.."
                     Try
-                        Client.DownloadFileAsync(New Uri(D2), appPath & "\PS3\Last\PS3UPDAT.PUP")
+                        Client.DownloadFileAsync(New Uri(latestUrl), appPath & "\PS3\Last\PS3UPDAT.PUP")
                     Catch
                         Log1.Text = "File error !!"
                     End Try
                 End If
                 If Console.SelectedItem = "PlayStation 4 - [PS4]" Then
-                    Dim D3 As String = Client.DownloadString("http://consoletools.example/PS_OS/PS4_F.txt")
+                    Dim latestUrl As String = Client.DownloadString("http://consoletools.example/PS_OS/PS4_F.txt")
                     Log1.Text = "Downloading file, please wait.."
                     Try
-                        Client.DownloadFileAsync(New Uri(D3), appPath & "\PS4\Last\PS4UPDATE.PUP")
+                        Client.DownloadFileAsync(New Uri(latestUrl), appPath & "\PS4\Last\PS4UPDATE.PUP")
                     Catch
                         Log1.Text = "File error !!"
                     End Try
                 End If
                 If Console.SelectedItem = "PlayStation 5 - [PS5]" Then
-                    Dim D4 As String = Client.DownloadString("http://consoletools.example/PS_OS/PS5_F.txt")
+                    Dim latestUrl As String = Client.DownloadString("http://consoletools.example/PS_OS/PS5_F.txt")
                     Log1.Text = "Downloading file, please wait.."
                     Try
-                        Client.DownloadFileAsync(New Uri(D4), appPath & "\PS5\Last\PS5UPDATE.PUP")
+                        Client.DownloadFileAsync(New Uri(latestUrl), appPath & "\PS5\Last\PS5UPDATE.PUP")
                     Catch ex As Exception
                         Log1.Text = "File error !!"
                     End Try
