@@ -312,11 +312,9 @@ Public Class Form1
             Exit Sub
         End If
 
-        Dim str As String
         Dim UsbPath As String
 
-        str = Disks.Text
-        UsbPath = Mid(str, 1, 3)
+        UsbPath = Mid(Disks.Text, 1, 3)
 
         Call Process.Start(UsbPath)
 
@@ -487,8 +485,7 @@ Public Class Form1
     Private Sub T_Update_Tick(sender As Object, e As EventArgs) Handles T_Update.Tick
         T_Update.Enabled = False
         Process.Start(String.Format("{0}\Updater_PS.exe", appPath))
-        Dim Proc() = Process.GetProcesses
-        For Each R In Proc
+        For Each R In Process.GetProcesses
             If R.ProcessName = "LorreMex" Then
                 R.Kill()
             End If
