@@ -3,7 +3,7 @@ Imports System.IO
 Imports System.Net
 
 Public Class Form1
-    Private appPath As String = Path.Combine(Application.StartupPath, "")
+    Private appPath As String = Application.StartupPath
     Private ps5_Full_01 As String = "1LOvJH37gkSDhjR07s_XORrGrts3asfML" '22.02-06.02.00
     Private ps5_Full_02 As String = "1M7BlQf1gEKrKcntQ1A9Iis5dhv83gEA5" '22.02-06.50.00
     Private ps5_Full_03 As String = "1kdNfg3Gtxmf-pCjkdo2R-K186V8KM4R9" '23.01-07.00.00
